@@ -23,8 +23,48 @@ Namespace My
 				Return CType(Me("MzInterface_lanmezo_SettleAccountsServiceImplService"),String)
 			End Get
 		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14330;Initial Catalog=his;User ID=sa;Password=sa")>  _
+		Public ReadOnly Property sConn() As String
+			Get
+				Return CType(Me("sConn"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("H0001")>  _
+		Public ReadOnly Property strYLJGBM() As String
+			Get
+				Return CType(Me("strYLJGBM"),String)
+			End Get
+		End Property
+		
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("示例医院")>  _
+		Public ReadOnly Property strBT() As String
+			Get
+				Return CType(Me("strBT"),String)
+			End Get
+		End Property
 	End Class
 End Namespace
 
 Namespace My
+    
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.MzInterface.My.MySettings
+            Get
+                Return Global.MzInterface.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace

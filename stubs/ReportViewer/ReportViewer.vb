@@ -27,6 +27,7 @@ Namespace Microsoft.Reporting.WinForms
     Public Class LocalReport
         Private resourceName As String
         Private resourceAssembly As Assembly
+        Private report As XElement
         Friend ReadOnly Values As New Dictionary(Of String, String)
 
         Public Property ReportEmbeddedResource As String
@@ -37,14 +38,19 @@ Namespace Microsoft.Reporting.WinForms
             Set(ByVal value As String)
                 resourceName = value
                 resourceAssembly = Assembly.GetCallingAssembly()
+                report = Nothing
             End Set
         End Property
 
+        ' The report definition, read once from the resource.
         Friend Function Definition() As XElement
-            Using stream = resourceAssembly.GetManifestResourceStream(resourceName)
-                If stream Is Nothing Then Throw New InvalidOperationException("No embedded report named '" & resourceName & "'.")
-                Return XElement.Load(stream)
-            End Using
+            If report Is Nothing Then
+                Using stream = resourceAssembly.GetManifestResourceStream(resourceName)
+                    If stream Is Nothing Then Throw New InvalidOperationException("No embedded report named '" & resourceName & "'.")
+                    report = XElement.Load(stream)
+                End Using
+            End If
+            Return report
         End Function
 
         Public Sub SetParameters(ByVal parameters As IEnumerable(Of ReportParameter))

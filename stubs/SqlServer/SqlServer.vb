@@ -147,7 +147,7 @@ Module SqlServer
         Catch ex As SqliteException
             Dim server = "SqlServer"
             reply.Write(CByte(&HAA)) ' ERROR, class 16
-            reply.Write(CShort(16 + 2 * ex.Message.Length + 2 * server.Length))
+            reply.Write(CShort(14 + 2 * ex.Message.Length + 2 * server.Length))
             reply.Write(50000)
             reply.Write(New Byte() {1, 16})
             reply.Write(CShort(ex.Message.Length))

@@ -34,8 +34,8 @@ Public Class Database
     '*
     Public Sub Open()
         If SqlConn Is Nothing Then '如果连接未打开
-            ' sConn is read only when this instance first creates its connection, so later changes
-            ' to it do not affect an existing connection.
+            ' sConn is read only when this instance creates its connection, so later changes
+            ' to it do not affect an open connection.
             SqlConn = New SqlConnection(sConn)
 
             SqlConn.Open()
@@ -52,6 +52,7 @@ Public Class Database
     Public Sub Close()
         If Not SqlConn Is Nothing Then
             SqlConn.Close() 'Close the connection
+            SqlConn = Nothing
         End If
     End Sub
 

@@ -4,8 +4,8 @@ Imports Microsoft.Reporting.WinForms
 ''' </summary>
 Public Class FrmPrintMZTC
     Private Sub FrmPrintMZTC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim db As Database = New Database
         Try
-            Dim db As Database = New Database
             Dim dvMZJBXX As DataView = New DataView
             Dim prm As ReportParameter
             ' One-element array reused, so each SetParameters call sets exactly one parameter;
@@ -81,6 +81,8 @@ Public Class FrmPrintMZTC
             ' Any failure, including a parameter unknown to the report, only shows its message;
             ' the form still opens.
             MsgBox(ex.Message)
+        Finally
+            db.Close()
         End Try
     End Sub
 

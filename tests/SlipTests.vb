@@ -66,7 +66,16 @@ Public Class SlipTests
     <Fact>
     Public Sub SlipShowsTheRowOfTheSerialNumberAndTheInstitution()
         Insert("'O''1','0','王五','110101199001011234','G9','2026-12-01',1.5,2000,300.25,4,5,6,7,8,9,10,11,12.5")
-        Dim shown = Slip("O'1")
+        ' With a pool of one connection, another opens only if the slip hands its own back.
+        Dim saved = Database.sConn
+        Database.sConn = saved & ";Max Pool Size=1;Connect Timeout=2"
+        Dim shown As Dictionary(Of String, String)
+        Try
+            shown = Slip("O'1")
+            Assert.Equal(1, New Database().RunSelectSQL("SELECT 1").Count)
+        Finally
+            Database.sConn = saved
+        End Try
         Assert.Equal("测试医院门诊统筹结算单", shown("yljgmc"))
         Dim expected = New Dictionary(Of String, String) From {
             {"yljgbh", "H0002"}, {"xm", "王五"}, {"sfzh", "110101199001011234"}, {"grbh", "G9"}, {"jzrq", "2026-12-01"},
@@ -99,7 +108,7 @@ Public Class SlipTests
         ' A statement that returns no result set leaves no table to return.
         Assert.Throws(Of IndexOutOfRangeException)(Function() db.RunSelectSQL("DELETE FROM mz_mztc WHERE lsh = 'D1'"))
         Assert.Contains("no such table", Assert.Throws(Of SqlException)(Sub() db.RunDelOrInsSQL("DELETE FROM mz_none")).Message)
-        ' sConn is read only when an instance first connects.
+        ' sConn is read only when an instance connects.
         Dim saved = Database.sConn
         Database.sConn = "Data Source=127.0.0.1,1;Connect Timeout=2"
         Try
@@ -108,6 +117,9 @@ Public Class SlipTests
         Finally
             Database.sConn = saved
         End Try
+        db.Close()
+        ' A closed instance connects again.
+        db.RunDelOrInsSQL("DELETE FROM mz_mztc WHERE lsh = 'D1'")
         db.Close()
     End Sub
 End Class

@@ -6,8 +6,7 @@ Public Class FrmPrintMZTC
     Private Sub FrmPrintMZTC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim db As Database = New Database
         Try
-            Dim dvMZJBXX As DataView = New DataView
-            Dim prm As ReportParameter
+            Dim dvMZJBXX As DataView
             ' One-element array reused, so each SetParameters call sets exactly one parameter;
             ' names must match the report's parameters.
             Dim prms(0) As ReportParameter
@@ -17,61 +16,43 @@ Public Class FrmPrintMZTC
             ' With no matching row no parameters are set, yet the report is still refreshed and
             ' shown; with several rows only the first is used.
             If dvMZJBXX.Count > 0 Then
-                prm = New ReportParameter("yljgbh", FrmMZTC.strYLJGBM)
-                prms(0) = prm
+                prms(0) = New ReportParameter("yljgbh", FrmMZTC.strYLJGBM)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("yljgmc", FrmMZTC.strBT)
-                prms(0) = prm
+                prms(0) = New ReportParameter("yljgmc", FrmMZTC.strBT)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("xm", dvMZJBXX(0)("xm").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("xm", dvMZJBXX(0)("xm").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("sfzh", dvMZJBXX(0)("sfzh").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("sfzh", dvMZJBXX(0)("sfzh").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("grbh", dvMZJBXX(0)("grbh").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("grbh", dvMZJBXX(0)("grbh").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("jzrq", dvMZJBXX(0)("jzrq").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("jzrq", dvMZJBXX(0)("jzrq").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
                 ' Report parameter names differ from column names here (bnje from bnbx, bcfd from
                 ' fdx).
-                prm = New ReportParameter("bnje", dvMZJBXX(0)("bnbx").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("bnje", dvMZJBXX(0)("bnbx").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("bcfd", dvMZJBXX(0)("fdx").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("bcfd", dvMZJBXX(0)("fdx").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("bcfy", dvMZJBXX(0)("bcfy").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("bcfy", dvMZJBXX(0)("bcfy").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("tcw", dvMZJBXX(0)("tcw").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("tcw", dvMZJBXX(0)("tcw").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("ylzf", dvMZJBXX(0)("ylzf").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("ylzf", dvMZJBXX(0)("ylzf").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("tcje", dvMZJBXX(0)("tcje").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("tcje", dvMZJBXX(0)("tcje").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("ybx", dvMZJBXX(0)("ybx").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("ybx", dvMZJBXX(0)("ybx").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("ybzlf", dvMZJBXX(0)("ybzlf").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("ybzlf", dvMZJBXX(0)("ybzlf").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("zlfbx", dvMZJBXX(0)("zlfbx").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("zlfbx", dvMZJBXX(0)("zlfbx").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("zfy", dvMZJBXX(0)("zfy").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("zfy", dvMZJBXX(0)("zfy").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("tcbx", dvMZJBXX(0)("tcbx").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("tcbx", dvMZJBXX(0)("tcbx").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
-                prm = New ReportParameter("zfze", dvMZJBXX(0)("zfze").ToString)
-                prms(0) = prm
+                prms(0) = New ReportParameter("zfze", dvMZJBXX(0)("zfze").ToString)
                 Me.ReportViewer1.LocalReport.SetParameters(prms)
             End If
             ' Refresh follows the parameter calls so the report renders with them.
